@@ -206,7 +206,7 @@ Public Class Setting
         MyIconForm.init(Text)
 
         'iniファイル 設定のある場合 - Load処理の最後
-        Cmd_cancel.PerformClick()
+        Cmd_cancel_Click(Cmd_cancel, EventArgs.Empty)
 
     End Sub
 
