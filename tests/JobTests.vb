@@ -58,6 +58,13 @@ Public Class JobTests
         Raise(icon, "Timer1_Tick", EventArgs.Empty)
     End Sub
 
+    ' Gives a tick and returns the title of the balloon it gave, or "" where it gave none.
+    Private Function BalloonOnTick() As String
+        icon.NotifyIcon1.BalloonTipTitle = ""
+        Tick()
+        Return icon.NotifyIcon1.BalloonTipTitle
+    End Function
+
     ' Clicks チェック and returns the message box's caption and text, closing it.
     Private Function CheckMessage() As String
         Dim text As String = Nothing
@@ -138,12 +145,9 @@ Public Class JobTests
         Assert.Equal("バッテリー容量が30%以下になりました。" & vbCrLf & "AC電源に接続してください。", icon.NotifyIcon1.BalloonTipText)
 
         Main.Chk_sound.Checked = False
-        icon.NotifyIcon1.BalloonTipTitle = ""
-        Tick()
-        Assert.Equal("", icon.NotifyIcon1.BalloonTipTitle)
+        Assert.Equal("", BalloonOnTick())
         icon.SetLevel(30, 80)
-        Tick()
-        Assert.Equal("バッテリーセーバー（容量：25%）", icon.NotifyIcon1.BalloonTipTitle)
+        Assert.Equal("バッテリーセーバー（容量：25%）", BalloonOnTick())
     End Sub
 
     <Fact>
@@ -155,9 +159,7 @@ Public Class JobTests
         Assert.Equal(ToolTipIcon.Info, icon.NotifyIcon1.BalloonTipIcon)
         Assert.Equal("バッテリー容量が80%以上になりました。" & vbCrLf & "AC電源を切り離してください。", icon.NotifyIcon1.BalloonTipText)
 
-        icon.NotifyIcon1.BalloonTipText = ""
-        Tick()
-        Assert.Equal("", icon.NotifyIcon1.BalloonTipText)
+        Assert.Equal("", BalloonOnTick())
         Supply("0", "25")
         Tick()
         Assert.Equal(ToolTipIcon.Warning, icon.NotifyIcon1.BalloonTipIcon)
@@ -173,15 +175,11 @@ Public Class JobTests
         Supply("0", "25")
         Start()
         Tick()
-        icon.NotifyIcon1.BalloonTipTitle = ""
-        Tick()
-        Assert.Equal("バッテリーセーバー（容量：25%）", icon.NotifyIcon1.BalloonTipTitle)
+        Assert.Equal("バッテリーセーバー（容量：25%）", BalloonOnTick())
 
         Main.Chk_msg.Checked = False
-        icon.NotifyIcon1.BalloonTipTitle = ""
         icon.SetLevel(30, 80)
-        Tick()
-        Assert.Equal("", icon.NotifyIcon1.BalloonTipTitle)
+        Assert.Equal("", BalloonOnTick())
     End Sub
 
     <Fact>
