@@ -270,6 +270,7 @@ Public Class BtIcon
         Dim DispStr As String
         Dim DispHeight As Integer
         Dim DispWidth As Integer
+        Dim DispOrigin As Point
 
         btLowLevel = LowLevel
         ' New levels reset both flags so the next check can warn at once.
@@ -291,18 +292,20 @@ Public Class BtIcon
         '表示位置
         DispHeight = Screen.GetWorkingArea(Me).Height
         DispWidth = Screen.GetWorkingArea(Me).Width
+        ' The working area may start past a taskbar on the top or left, or on another screen.
+        DispOrigin = Screen.GetWorkingArea(Me).Location
         DispLocation = Setting.GetIconLocation()
 
         ' Any other location code leaves the form where it is.
         Select Case DispLocation
             Case "TL"
-                Me.Location = New Point(0, 0)
+                Me.Location = DispOrigin
             Case "BL"
-                Me.Location = New Point(0, DispHeight - Me.Height)
+                Me.Location = DispOrigin + New Size(0, DispHeight - Me.Height)
             Case "TR"
-                Me.Location = New Point(DispWidth - Me.Width, 0)
+                Me.Location = DispOrigin + New Size(DispWidth - Me.Width, 0)
             Case "BR"
-                Me.Location = New Point(DispWidth - Me.Width, DispHeight - Me.Height)
+                Me.Location = DispOrigin + New Size(DispWidth - Me.Width, DispHeight - Me.Height)
         End Select
 
 

@@ -327,7 +327,7 @@ Public Class Setting
     ) Handles Chk_snooze.CheckedChanged
 
         info_Snooze = Chk_snooze.Checked
-        TB_snooze_time.Enabled = Chk_snooze.Checked
+        TB_snooze_time.Enabled = Chk_snooze.Checked And Chk_snooze.Enabled
     End Sub
     'サウンドチェックボックス
     Private Sub Chk_sound_CheckedChanged(
@@ -436,7 +436,8 @@ Public Class Setting
             .NotifyMessage = info_Message
             .Sound = info_Sound
             .Snooze = info_Snooze
-            info_SnoozeTime = Integer.Parse(TB_snooze_time.Text)
+            ' Pasted text skips the key filter; text that is not a number keeps the saved minutes.
+            If Not Integer.TryParse(TB_snooze_time.Text, info_SnoozeTime) Then info_SnoozeTime = .SnoozeTime
             .SnoozeTime = info_SnoozeTime
             .IconShow = show_Icon
             .IconLocation = show_IconLocation
@@ -470,7 +471,7 @@ Public Class Setting
     Private Sub ShowMyIcon()
         'ミニアイコン制御
         If show_Icon Then
-            '初回のみ出力
+            '初回と非表示設定の後のみ出力
             If Not MyIconShowd Then
                 MyIconForm.Show()
                 MyIconShowd = True
@@ -479,6 +480,7 @@ Public Class Setting
             If MyIconForm.Visible Then
                 MyIconForm.Hide()
             End If
+            MyIconShowd = False
         End If
     End Sub
 

@@ -251,6 +251,13 @@ Public Class JobTests
         s.Chk_Icon.Checked = False
         s.Cmd_OK.PerformClick()
         Assert.False(icon.Visible)
+        ' Turned on again, with pasted text in the snooze box, which keeps the saved minutes.
+        icon.Mn_setting.PerformClick()
+        s.Chk_Icon.Checked = True
+        s.TB_snooze_time.Text = "1a"
+        s.Cmd_OK.PerformClick()
+        SaveBattery.My.Settings.Reload()
+        Assert.Equal("True|12", icon.Visible & "|" & SaveBattery.My.Settings.SnoozeTime)
 
         icon.Mn_setting.PerformClick()
         s.Close()
@@ -298,8 +305,8 @@ Public Class JobTests
         Start()
         Dim area As Rectangle = Screen.GetWorkingArea(icon)
         Dim corners As New Dictionary(Of CheckBox, Point) From {
-            {Main.Chk_IconTopLeft, New Point(0, 0)}, {Main.Chk_IconTopRight, New Point(area.Width - icon.Width, 0)},
-            {Main.Chk_IconBotLeft, New Point(0, area.Height - icon.Height)}, {Main.Chk_IconBotRight, New Point(area.Width - icon.Width, area.Height - icon.Height)}}
+            {Main.Chk_IconTopLeft, area.Location}, {Main.Chk_IconTopRight, New Point(area.Right - icon.Width, area.Top)},
+            {Main.Chk_IconBotLeft, New Point(area.Left, area.Bottom - icon.Height)}, {Main.Chk_IconBotRight, New Point(area.Right - icon.Width, area.Bottom - icon.Height)}}
         For Each corner As KeyValuePair(Of CheckBox, Point) In corners
             Raise(Main, "Chk_IconLocation_Click", EventArgs.Empty, corner.Key)
             icon.SetLevel(30, 80)
