@@ -54,13 +54,13 @@ Public Class BtIcon
 
     End Sub
 
-    Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
+    Private Sub BtIcon_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         ' This stores the press offset inside the form; the move handler keeps that offset under
         ' the cursor to drag the borderless form.
         mousePoint = New Point(e.X, e.Y)
     End Sub
 
-    Private Sub Form1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
+    Private Sub BtIcon_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         If (e.Button And System.Windows.Forms.MouseButtons.Left) = System.Windows.Forms.MouseButtons.Left Then
             Me.Location = New Point(Me.Location.X + e.X - mousePoint.X, _
                                     Me.Location.Y + e.Y - mousePoint.Y)

@@ -164,7 +164,7 @@ Public Class Setting
     End Sub
 
     'Load
-    Private Sub Form1_Load(
+    Private Sub Setting_Load(
         ByVal sender As System.Object,
         ByVal e As System.EventArgs
     ) Handles MyBase.Load
@@ -467,20 +467,20 @@ Public Class Setting
     End Sub
 
     Private MyIconForm As BtIcon
-    Private MyIconShowd As Boolean = False
+    Private MyIconShown As Boolean = False
     Private Sub ShowMyIcon()
         'ミニアイコン制御
         If show_Icon Then
             '初回と非表示設定の後のみ出力
-            If Not MyIconShowd Then
+            If Not MyIconShown Then
                 MyIconForm.Show()
-                MyIconShowd = True
+                MyIconShown = True
             End If
         Else
             If MyIconForm.Visible Then
                 MyIconForm.Hide()
             End If
-            MyIconShowd = False
+            MyIconShown = False
         End If
     End Sub
 

@@ -314,9 +314,9 @@ Public Class JobTests
         Next
 
         Dim before As Point = icon.Location
-        Raise(icon, "Form1_MouseDown", New MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0))
-        Raise(icon, "Form1_MouseMove", New MouseEventArgs(MouseButtons.Left, 0, 15, 20, 0))
-        Raise(icon, "Form1_MouseMove", New MouseEventArgs(MouseButtons.None, 0, 40, 40, 0))
+        Raise(icon, "BtIcon_MouseDown", New MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0))
+        Raise(icon, "BtIcon_MouseMove", New MouseEventArgs(MouseButtons.Left, 0, 15, 20, 0))
+        Raise(icon, "BtIcon_MouseMove", New MouseEventArgs(MouseButtons.None, 0, 40, 40, 0))
         Assert.Equal(New Point(before.X + 5, before.Y + 10), icon.Location)
     End Sub
 End Class
