@@ -4,7 +4,7 @@
 ''' Each test runs the program's own forms from the default settings, on a battery folder of its own
 ''' that the stand-in reads through SAVEBATTERY_POWER_SUPPLY, and leaves nothing open.
 ''' </summary>
-Public Class JobTests
+Public Class SaveBatteryTests
     Implements IDisposable
 
     Private ReadOnly folder As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
