@@ -31,13 +31,11 @@ Public Class PowerStatus
         Return Supplies("Battery").FirstOrDefault()
     End Function
 
-    Private Shared Function Status() As String
-        Dim bt As String = Battery()
+    Private Shared Function Status(ByVal bt As String) As String
         Return If(bt Is Nothing, Nothing, Read(bt, "status"))
     End Function
 
-    Private Shared Function Capacity() As Integer
-        Dim bt As String = Battery()
+    Private Shared Function Capacity(ByVal bt As String) As Integer
         Dim value As Integer
         If bt Is Nothing OrElse Not Integer.TryParse(Read(bt, "capacity"), value) Then Return -1
         Return value
@@ -47,28 +45,29 @@ Public Class PowerStatus
         Get
             Dim mains As String() = Supplies("Mains")
             If Array.Exists(mains, Function(d) Read(d, "online") = "1") Then Return PowerLineStatus.Online
-            If mains.Length > 0 OrElse Status() = "Discharging" Then Return PowerLineStatus.Offline
+            If mains.Length > 0 OrElse Status(Battery()) = "Discharging" Then Return PowerLineStatus.Offline
             Return PowerLineStatus.Unknown
         End Get
     End Property
 
     Public ReadOnly Property BatteryLifePercent As Single
         Get
-            Dim value As Integer = Capacity()
+            Dim value As Integer = Capacity(Battery())
             Return If(value < 0, 2.55F, value / 100.0F)
         End Get
     End Property
 
     Public ReadOnly Property BatteryChargeStatus As BatteryChargeStatus
         Get
-            If Battery() Is Nothing Then Return BatteryChargeStatus.NoSystemBattery
-            Dim value As Integer = Capacity()
+            Dim bt As String = Battery()
+            If bt Is Nothing Then Return BatteryChargeStatus.NoSystemBattery
+            Dim value As Integer = Capacity(bt)
             If value < 0 Then Return BatteryChargeStatus.Unknown
             Dim result As BatteryChargeStatus = 0
             If value > 66 Then result = BatteryChargeStatus.High
             If value < 33 Then result = BatteryChargeStatus.Low
             If value < 5 Then result = BatteryChargeStatus.Critical
-            If Status() = "Charging" Then result = result Or BatteryChargeStatus.Charging
+            If Status(bt) = "Charging" Then result = result Or BatteryChargeStatus.Charging
             Return result
         End Get
     End Property
@@ -76,7 +75,7 @@ Public Class PowerStatus
     ' Seconds that the given amount lasts at the present draw while discharging; -1 otherwise.
     Private Shared Function Seconds(ByVal energy As String, ByVal charge As String) As Integer
         Dim bt As String = Battery()
-        If bt Is Nothing OrElse Read(bt, "status") <> "Discharging" Then Return -1
+        If Status(bt) <> "Discharging" Then Return -1
         Dim amount, rate As Double
         If Double.TryParse(Read(bt, energy), amount) AndAlso Double.TryParse(Read(bt, "power_now"), rate) AndAlso rate > 0 Then
             Return CInt(amount / rate * 3600)
